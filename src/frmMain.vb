@@ -168,11 +168,11 @@ Public Class frmMain
 			lbResults.Items.Clear()
 			wRCnt = 0
 			ReDim wRslt(0)
-			Dim SecStart As Double = Timer
+			Dim SecStart As Double = DateAndTime.Timer
 
 			Call GenerateWordList(txtLetters.Text.ToUpper, Val(txtLength.Text))
 
-			sbMsg.Text = "Found " & numFormat(wRCnt) & " matching words in " & Format(Timer - SecStart, "##0.000") & " seconds"
+			sbMsg.Text = "Found " & numFormat(wRCnt) & " matching words in " & Format(DateAndTime.Timer - SecStart, "##0.000") & " seconds"
 			Call PopulateWordList(wRslt)
 
 			' Display letter boxes
@@ -236,12 +236,12 @@ Public Class frmMain
 		lbResults.Items.Clear()
 		wRCnt = 0
 		ReDim wRslt(0)
-		Dim SecStart As Double = Timer
+		Dim SecStart As Double = DateAndTime.Timer
 
 		' The word length comes from the number of visible boxes, not from the length box.
 		Call GenerateWordList(txtLetters.Text.ToUpper, MatchLetters.Length, MatchLetters)
 
-		sbMsg.Text = "Found " & numFormat(wRCnt) & " matching words in " & Format(Timer - SecStart, "##0.000") & " seconds"
+		sbMsg.Text = "Found " & numFormat(wRCnt) & " matching words in " & Format(DateAndTime.Timer - SecStart, "##0.000") & " seconds"
 		Call PopulateWordList(wRslt)
 	End Sub
 
@@ -455,7 +455,7 @@ ErrorHandler:
 		lbResults.Items.Clear()
 		wRCnt = 0
 		ReDim wRslt(0)
-		Dim SecStart As Double = Timer
+		Dim SecStart As Double = DateAndTime.Timer
 
 		' Each call appends, so results are grouped by length, shortest first, up to the number of
 		' letters.
@@ -469,7 +469,7 @@ ErrorHandler:
 			Next
 		End If
 
-		sbMsg.Text = "Found " & numFormat(wRCnt) & " matching words in " & Format(Timer - SecStart, "##0.000") & " seconds"
+		sbMsg.Text = "Found " & numFormat(wRCnt) & " matching words in " & Format(DateAndTime.Timer - SecStart, "##0.000") & " seconds"
 		Call PopulateWordList(wRslt)
 
 		lbResults.Focus()
