@@ -499,6 +499,9 @@ ErrorHandler:
 			bNo3LetterWords = True
 		End If
 
+		' Runs the search first, so its "Found ..." status does not replace the one set below.
+		Call CreateWordList()
+
 		If bNo3LetterWords Then
 			' PictureBox1 is hidden and only supplies this image.
 			btnNo3.BackgroundImage = PictureBox1.Image
@@ -509,8 +512,6 @@ ErrorHandler:
 			btnNo3.Text = "3"
 			sbMsg.Text = "Showing 3 letter words"
 		End If
-
-		Call CreateWordList()
 	End Sub
 
 	Private Sub mnuSelectDictionary_Click(sender As Object, e As EventArgs) Handles mnuSelectDictionary.Click
