@@ -190,9 +190,9 @@ Public Class WordHelperTests
     Public Sub Cleanup_RefusedLengthsTouchNoFile()
         Start(Words)
 
-        ' A maximum follows each refused answer, for a cleanup that wrongly goes on to take.
+        ' The "5" after the refused minimum is for a cleanup that wrongly goes on to ask a maximum.
         AnswerDialogs(AddressOf Window.mnuCleanupWordList.PerformClick, "2", "5")
-        AnswerDialogs(AddressOf Window.mnuCleanupWordList.PerformClick, "5", "4", "9")
+        AnswerDialogs(AddressOf Window.mnuCleanupWordList.PerformClick, "5", "4")
 
         Assert.Equal(Words, File.ReadAllLines(DictionaryFile))
         Assert.False(File.Exists(DictionaryFile & ".bak"))
