@@ -67,7 +67,7 @@ Public Class frmMain
 			AddToLog("Type in the provided letters and press <enter>")
 		Else
 			' A single empty entry lets the searches loop without finding anything.
-			ReDim WordList(0)
+			WordList = {""}
 			AddToLog("Loading dictionary file... dictionary file does not exist!")
 			sbMsg.Text = "Error!  Dictionary file does Not exist!"
 		End If
@@ -274,7 +274,7 @@ Public Class frmMain
 				x = InStr(1, LL, Mid(wL, ii, 1))
 				If x = 0 Then Exit For
 
-				If Len(LL) > 1 Then LL = Strings.Left(LL, x - 1) & Mid(LL, x + 1)
+				LL = Strings.Left(LL, x - 1) & Mid(LL, x + 1)
 			Next
 
 			' True only when the letter loop ran to the end without Exit For.
@@ -319,7 +319,7 @@ Public Class frmMain
 				x = InStr(1, LL, Mid(wL, ii, 1))
 				If x = 0 Then Exit For
 
-				If Len(LL) > 1 Then LL = Strings.Left(LL, x - 1) & Mid(LL, x + 1)
+				LL = Strings.Left(LL, x - 1) & Mid(LL, x + 1)
 			Next
 
 			If ii > Len(wL) Then
@@ -371,6 +371,8 @@ Public Class frmMain
 			Exit Sub
 		End If
 
+		' A last line without its line break would otherwise run into the new word.
+		If FileLen(Dictionary) > 0 And Not File.ReadAllText(Dictionary).EndsWith(vbLf) Then File.AppendAllText(Dictionary, vbCrLf)
 		File.AppendAllText(Dictionary, nWord.Trim & vbCrLf)
 
 		' Reloads so WordList matches the file that now holds the new word.
@@ -404,11 +406,11 @@ Public Class frmMain
 		Dim fileTemp As String
 
 		fN = FreeFile()
-		fileTemp = Path.GetTempFileName()
 
 		wDel = wDel.ToLower
 		' Entries containing a space are log lines, not words, so they are not deleted.
 		If InStr(wDel, " ") Then Exit Sub
+		fileTemp = Path.GetTempFileName()
 
 		lbResults.Items.Clear()
 
@@ -431,15 +433,16 @@ Public Class frmMain
         End If
 
         File.Copy(fileTemp, Dictionary)
+        File.Delete(fileTemp)
 
         sbMsg.Text = "Deleted word " & QS & wDel.ToLower & QS & " from the dictionary"
 
         ' Reloads from disk and reruns the search before the old scroll position and selection are
-        ' restored.
+        ' restored. The list is now shorter, so the selection is kept within it.
         WordList = File.ReadAllLines(Dictionary)
         CreateWordList()
         Me.lbResults.TopIndex = itop
-        Me.lbResults.SelectedIndex = iSelected
+        Me.lbResults.SelectedIndex = Math.Min(iSelected, Me.lbResults.Items.Count - 1)
 
         Exit Sub
 

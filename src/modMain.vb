@@ -13,8 +13,8 @@ Module modMain
 
     Public Sub CleanupDictionary()
 
-        ' Any error, including a failed backup or file write, jumps to L0 and ends the cleanup
-        ' without a message.
+        ' Any error, including a failed backup or file write, jumps to L0, which closes the file
+        ' and logs the error.
         On Error GoTo L0
 
         Dim i As Integer
@@ -102,6 +102,7 @@ Module modMain
             Next
         Next
         FileClose(iFile)
+        WordList = File.ReadAllLines(Dictionary)
 
         ' The new total is only logged when duplicates were removed.
         If jj > 0 Then
@@ -112,6 +113,11 @@ Module modMain
         frmMain.AddToLog("Done!")
 
 L0:
+        If Err.Number <> 0 Then frmMain.AddToLog("Error! " & Err.Number & " - " & Err.Description)
+        ' A close that fails again, as on a full disk, still releases the file and is ignored.
+        On Error GoTo -1
+        On Error Resume Next
+        FileClose()
 
     End Sub
 

@@ -95,11 +95,13 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Start_WithoutTheDictionaryFile_SaysItDoesNotExist()
+    Public Sub Start_WithoutTheDictionaryFile_SaysItDoesNotExistAndFindsNothing()
         SaveSetting("Word Helper", "General", "Dictionary file", Path.Combine(Folder, "none.txt"))
         ShowWindow()
 
         Assert.Contains("Loading dictionary file... dictionary file does not exist!", Results())
+        TypeInto(Window.txtLetters, "seat" & vbCr)
+        Assert.Empty(Results())
     End Sub
 
     <Fact>
@@ -184,6 +186,8 @@ Public Class WordHelperTests
         Assert.Equal({"bat", "car", "cart"}, File.ReadAllLines(DictionaryFile))
         Assert.Equal(original, File.ReadAllLines(DictionaryFile & ".bak"))
         Assert.Equal(2, Results().Count(Function(line) line = "Skipped duplicate word " & QS & "car" & QS))
+        TypeInto(Window.txtLetters, "car" & vbCr)
+        Assert.Equal({"car"}, Results())
     End Sub
 
     <Fact>
@@ -215,10 +219,12 @@ Public Class WordHelperTests
     Public Sub Job10_AddWordAppendsTheLetters()
         SaveSetting("Word Helper", "General", "Allow dictionary edits", "-1")
         Start(Words)
+        ' The file's last line has no line break, as in a list saved by hand.
+        File.WriteAllText(DictionaryFile, String.Join(vbCrLf, Words))
         TypeInto(Window.txtLetters, "toast")
         Window.btnAddWord.PerformClick()
 
-        Assert.Equal("toast", File.ReadAllLines(DictionaryFile).Last())
+        Assert.Equal(Words.Concat({"toast"}), File.ReadAllLines(DictionaryFile))
         Assert.Contains("Added word TOAST to the dictionary", Results())
     End Sub
 
