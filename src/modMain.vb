@@ -106,7 +106,7 @@ Module modMain
 
         ' The new total is only logged when duplicates were removed.
         If jj > 0 Then
-            v = numFormat(File.ReadAllLines(Dictionary).Count) & " words"
+            v = numFormat(UBound(WordList) + 1) & " words"
             frmMain.AddToLog("Dictionary now has " & v)
             frmMain.sbMsg.Text = "Dictionary contains " & v
         End If
