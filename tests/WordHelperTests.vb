@@ -82,7 +82,7 @@ Public Class WordHelperTests
     Private Shared ReadOnly Words As String() = {"sea", "seat", "east", "tea", "teat", "eats", "seats", "at", "teas"}
 
     <Fact>
-    Public Sub Job01_StartShowsTitleLoadsDictionaryAndLetters()
+    Public Sub StartShowsTitleLoadsDictionaryAndLetters()
         SaveSetting("Word Helper", "General", "Letters", "ABC")
         Start(Words)
 
@@ -105,7 +105,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job02_LettersFindEveryWordTheyMake_ShortestFirst()
+    Public Sub LettersFindEveryWordTheyMake_ShortestFirst()
         Start(Words)
         TypeInto(Window.txtLetters, "se1at" & vbCr)
 
@@ -117,7 +117,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job03_WordLengthFindsWordsOfThatLength()
+    Public Sub WordLengthFindsWordsOfThatLength()
         Start(Words)
         TypeInto(Window.txtLetters, "seat")
         TypeInto(Window.txtLength, "3" & vbCr)
@@ -128,7 +128,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job04_PositionBoxesMatchTheirLetterInAnyCase_BlankMatchesAny()
+    Public Sub PositionBoxesMatchTheirLetterInAnyCase_BlankMatchesAny()
         Start(Words)
         TypeInto(Window.txtLetters, "seat")
         TypeInto(Window.TxtLetters4, "s")
@@ -139,7 +139,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job05_ThreeButtonAndKeyHideAndShowThreeLetterWords()
+    Public Sub ThreeButtonAndKeyHideAndShowThreeLetterWords()
         Start(Words)
         TypeInto(Window.txtLetters, "seat" & vbCr)
 
@@ -155,7 +155,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job06_BackslashMovesToTheLettersBox()
+    Public Sub BackslashMovesToTheLettersBox()
         Start(Words)
         TypeInto(Window.lbResults, "\")
 
@@ -164,7 +164,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job07_SelectDictionaryFileLoadsTheChosenFile()
+    Public Sub SelectDictionaryFileLoadsTheChosenFile()
         Start(Words)
         Dim other As String = Path.Combine(Folder, "other.txt")
         File.WriteAllLines(other, {"cat", "act"})
@@ -177,7 +177,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job08_CleanupKeepsTheLengthsLowerCaseSortedEachOnce()
+    Public Sub CleanupKeepsTheLengthsLowerCaseSortedEachOnce()
         Dim original As String() = {"cart", "Car", "ab", "toolong", "bat", "car", "CAR"}
         Start(original)
 
@@ -203,7 +203,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job09_AllowDictionaryEditsToggles()
+    Public Sub AllowDictionaryEditsToggles()
         Start(Words)
 
         Window.mnuAllowEdits.PerformClick()
@@ -216,7 +216,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job10_AddWordAppendsTheLetters()
+    Public Sub AddWordAppendsTheLetters()
         SaveSetting("Word Helper", "General", "Allow dictionary edits", "-1")
         Start(Words)
         ' The file's last line has no line break, as in a list saved by hand.
@@ -240,7 +240,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job11_DeleteKeyRemovesTheWordInAnyCase()
+    Public Sub DeleteKeyRemovesTheWordInAnyCase()
         SaveSetting("Word Helper", "General", "Allow dictionary edits", "-1")
         Start("sea", "seat", "SEAT", "east")
         TypeInto(Window.txtLetters, "seat" & vbCr)
@@ -275,7 +275,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job12_InstructionsFileStandsBesideTheExe()
+    Public Sub InstructionsFileStandsBesideTheExe()
         Start(Words)
         Window.mnuInstructions.PerformClick()
 
@@ -283,7 +283,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job13_ExitSavesWhatTheNextStartPutsBack()
+    Public Sub ExitSavesWhatTheNextStartPutsBack()
         Start(Words)
         Dim other As String = Path.Combine(Folder, "other.txt")
         File.WriteAllLines(other, {"cat"})
@@ -302,7 +302,7 @@ Public Class WordHelperTests
     End Sub
 
     <Fact>
-    Public Sub Job14_ResultsListFollowsTheWindowSize()
+    Public Sub ResultsListFollowsTheWindowSize()
         Start(Words)
         Window.Size = New Size(600, 500)
 
