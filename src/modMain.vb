@@ -13,12 +13,12 @@ Module modMain
 
     Public Sub CleanupDictionary()
 
-        ' Any error, including a failed backup or file write, jumps to L0, which closes the file
-        ' and logs the error.
-        On Error GoTo L0
+        ' Any error, including a failed backup or file write, jumps to ErrorHandler, which logs the
+        ' error and closes the file.
+        On Error GoTo ErrorHandler
 
         Dim i As Integer
-        Dim jj As Integer = 0
+        Dim iDuplicates As Integer = 0
         Dim iFile As Integer = FreeFile()
         Dim iMatches() As String
         Dim iCount As Integer
@@ -96,7 +96,7 @@ Module modMain
                         PrintLine(iFile, iMatches(i))
                     Else
                         frmMain.AddToLog("Skipped duplicate word " & QS & iMatches(i) & QS)
-                        jj += 1
+                        iDuplicates += 1
                     End If
                 Next i
             Next
@@ -105,14 +105,14 @@ Module modMain
         WordList = File.ReadAllLines(Dictionary)
 
         ' The new total is only logged when duplicates were removed.
-        If jj > 0 Then
+        If iDuplicates > 0 Then
             v = numFormat(UBound(WordList) + 1) & " words"
             frmMain.AddToLog("Dictionary now has " & v)
             frmMain.sbMsg.Text = "Dictionary contains " & v
         End If
         frmMain.AddToLog("Done!")
 
-L0:
+ErrorHandler:
         If Err.Number <> 0 Then frmMain.AddToLog("Error! " & Err.Number & " - " & Err.Description)
         ' A close that fails again, as on a full disk, still releases the file and is ignored.
         On Error GoTo -1
