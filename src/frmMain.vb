@@ -21,10 +21,7 @@ Public Class frmMain
 		Title = Title & "." & Format(My.Application.Info.Version.Minor, "00")
 		Me.Text = Title
 
-		Dim XX As String
-
-		XX = AppPath & "\Full dictionary.txt"
-		Dictionary = GetSetting(RegT, "General", "Dictionary file", XX)
+		Dictionary = GetSetting(RegT, "General", "Dictionary file", AppPath & "\Full dictionary.txt")
 
 		' A nonzero stored value means edits are allowed. It is saved as "-1" because CLng(True)
 		' is -1.
@@ -176,7 +173,6 @@ Public Class frmMain
 			Call PopulateWordList(wRslt)
 
 			' Display letter boxes
-			Dim iLen As Integer = Val(txtLength.Text)
 			ShowLetterBoxes(Val(txtLength.Text))
 
 			e.Handled = True
@@ -521,10 +517,7 @@ ErrorHandler:
 
 		Dim fileDictionaryDlg As New OpenFileDialog
 
-		Dim x As String
-
-		x = "Dictionary files (*.txt)|*.txt"
-		fileDictionaryDlg.Filter = x
+		fileDictionaryDlg.Filter = "Dictionary files (*.txt)|*.txt"
 		fileDictionaryDlg.Multiselect = False
 		fileDictionaryDlg.Title = "Select dictionary file"
 		If fileDictionaryDlg.ShowDialog() <> DialogResult.OK Then Exit Sub
@@ -552,9 +545,7 @@ ErrorHandler:
 	End Sub
 
 	Private Sub mnuInstructions_Click(sender As Object, e As EventArgs) Handles mnuInstructions.Click
-		Dim cmd As String
-		cmd = AppPath & "\Word Helper Instructions.txt"
-		Call ShellFile(cmd)
+		Call ShellFile(AppPath & "\Word Helper Instructions.txt")
 	End Sub
 
 	Private Sub mnuAllowEdits_Click(sender As Object, e As EventArgs) Handles mnuAllowEdits.Click

@@ -9,8 +9,6 @@ Module modDisplays
         Dim fTop As String
         Dim fWidth As String
         Dim fHeight As String
-        Dim iPrimaryWidth As Integer
-        Dim iPrimaryHeight As Integer
         Dim iTotalWidth As Integer
         Dim iTotalHeight As Integer
 
@@ -21,9 +19,6 @@ Module modDisplays
         'If so, then reset everything to defaults,
         'because we don't want a form appear totally outside the visible
         'area, or possibly super large.
-
-        iPrimaryWidth = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
-        iPrimaryHeight = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
 
         'Is there more than one monitor attached to the computer?
         For Each scr As Screen In Screen.AllScreens
@@ -75,8 +70,6 @@ Module modDisplays
         Dim fTop As String
         Dim fWidth As String
         Dim fHeight As String
-        Dim iPrimaryWidth As Integer
-        Dim iPrimaryHeight As Integer
         Dim iTotalWidth As Integer
         Dim iTotalHeight As Integer
 
@@ -86,9 +79,6 @@ Module modDisplays
         fTop = myForm.Top
         fWidth = myForm.Width
         fHeight = myForm.Height
-
-        iPrimaryWidth = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
-        iPrimaryHeight = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
 
         For Each scr As Screen In Screen.AllScreens
             iTotalWidth = iTotalWidth + scr.Bounds.Width
