@@ -145,7 +145,7 @@ Public Class frmMain
 			End If
 		End If
 
-		If KA = Chr(13) Then
+		If KA = vbCr Then
 			CreateWordList()
 			e.Handled = True
 		End If
@@ -161,7 +161,7 @@ Public Class frmMain
 
 		KA = UCase(e.KeyChar)
 
-		If KA = Chr(13) Then
+		If KA = vbCr Then
 			lbResults.Items.Clear()
 			wRCnt = 0
 			ReDim wRslt(0)
@@ -212,8 +212,8 @@ Public Class frmMain
 	''' Any change to a position box reruns the search with the pattern built below.
 	''' </summary>
 	Private Sub TxtLetters1_TextChanged(sender As Object, e As EventArgs) Handles _
-		Txtletters1.TextChanged, TxtLetters2.TextChanged, TxtLetters3.TextChanged, TxtLetters4.TextChanged, _
-		Txtletters5.TextChanged, TxtLetters6.TextChanged, TxtLetters7.TextChanged, TxtLetters8.TextChanged
+		TxtLetters1.TextChanged, TxtLetters2.TextChanged, TxtLetters3.TextChanged, TxtLetters4.TextChanged, _
+		TxtLetters5.TextChanged, TxtLetters6.TextChanged, TxtLetters7.TextChanged, TxtLetters8.TextChanged
 		Dim MatchLetters As String = ""
 
 		' Unfilled positions become spaces, which match any letter. For example, five visible
@@ -384,7 +384,7 @@ Public Class frmMain
 	Private Sub lbResults_KeyDown(sender As Object, e As KeyEventArgs) Handles lbResults.KeyDown
         On Error GoTo ErrorHandler
 
-        If UCase(e.KeyCode) <> UCase(Keys.Delete) Then Exit Sub
+        If e.KeyCode <> Keys.Delete Then Exit Sub
 		' Reject if editing is not allowed
 		If Not bAllowEdits Then Exit Sub
 
