@@ -211,7 +211,7 @@ Public Class frmMain
 	''' <summary>
 	''' Any change to a position box reruns the search with the pattern built below.
 	''' </summary>
-	Private Sub TxtLetters1_TextChanged(sender As Object, e As EventArgs) Handles _
+	Private Sub LetterBoxes_TextChanged(sender As Object, e As EventArgs) Handles _
 		TxtLetters1.TextChanged, TxtLetters2.TextChanged, TxtLetters3.TextChanged, TxtLetters4.TextChanged, _
 		TxtLetters5.TextChanged, TxtLetters6.TextChanged, TxtLetters7.TextChanged, TxtLetters8.TextChanged
 		Dim MatchLetters As String = ""
