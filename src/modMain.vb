@@ -20,7 +20,7 @@ Module modMain
         Dim i As Integer
         Dim iDuplicates As Integer = 0
         Dim iFile As Integer = FreeFile()
-        Dim iMatches() As String
+        Dim cMatches() As String
         Dim iCount As Integer
         Dim cAlphabet As String = "abcdefghijklmnopqrstuvwxyz"
         Dim cLetter1 As String = ""
@@ -77,25 +77,25 @@ Module modMain
                 cLetter2 = Mid(cAlphabet, jx, 1)
                 ' Slot 0 stays an empty string. Matches start at index 1, which the sort and
                 ' duplicate check both rely on.
-                ReDim iMatches(0)
+                ReDim cMatches(0)
                 iCount = 0
                 For i = LBound(WordList) To UBound(WordList)
                     If Left(WordList(i), 2) = cLetter1 & cLetter2 Then
                         iCount = iCount + 1
                         ' The buffer grows 200 slots at a time, then is trimmed to exactly iCount.
-                        If iCount > UBound(iMatches) Then ReDim Preserve iMatches(iCount + 200)
-                        iMatches(iCount) = WordList(i)
+                        If iCount > UBound(cMatches) Then ReDim Preserve cMatches(iCount + 200)
+                        cMatches(iCount) = WordList(i)
                     End If
                 Next i
-                ReDim Preserve iMatches(iCount)
-                SortStringArray(iMatches)
-                For i = 1 To UBound(iMatches)
+                ReDim Preserve cMatches(iCount)
+                SortStringArray(cMatches)
+                For i = 1 To UBound(cMatches)
                     ' Sorting puts duplicates next to each other, so comparing with the previous
                     ' entry finds them. The empty slot 0 means the first word is always written.
-                    If Not iMatches(i) = iMatches(i - 1) Then
-                        PrintLine(iFile, iMatches(i))
+                    If Not cMatches(i) = cMatches(i - 1) Then
+                        PrintLine(iFile, cMatches(i))
                     Else
-                        frmMain.AddToLog("Skipped duplicate word " & QS & iMatches(i) & QS)
+                        frmMain.AddToLog("Skipped duplicate word " & QS & cMatches(i) & QS)
                         iDuplicates += 1
                     End If
                 Next i
